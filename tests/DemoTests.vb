@@ -18,24 +18,33 @@ Public Class DemoTests
     End Function
 
     ''' <summary>
+    ''' Clicks a menu item and answers the modal dialog that its handler opens.
+    ''' </summary>
+    Private Shared Sub ClickAndAnswer(ByVal tsmi As ToolStripItem, ByVal subOdgovor As Action(Of Form))
+        Dim tmrDialog As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tmrDialog.Tick, Sub()
+                                       Dim dlg As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                       If dlg IsNot Nothing Then
+                                           tmrDialog.Stop()
+                                           subOdgovor(dlg)
+                                       End If
+                                   End Sub
+        tmrDialog.Start()
+        tsmi.PerformClick()
+        tmrDialog.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' Shows the main form and clicks Connect One Shot; the connect dialog gets the stand-in's port
     ''' typed in and OK clicked.
     ''' </summary>
     Private Shared Function ConnectedMain(ByVal server As StandIn) As frmMain
         Dim frm As frmMain = Global.My.MyProject.Forms.frmMain
         frm.Show()
-        Dim tmrDialog As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tmrDialog.Tick, Sub()
-                                       Dim dlg As frmConnect = Application.OpenForms.OfType(Of frmConnect).FirstOrDefault
-                                       If dlg IsNot Nothing AndAlso dlg.Visible Then
-                                           tmrDialog.Stop()
-                                           dlg.txtPort.Text = server.Port.ToString
-                                           dlg.btnOK.PerformClick()
-                                       End If
-                                   End Sub
-        tmrDialog.Start()
-        frm.tsmiConnectOneShot.PerformClick()
-        tmrDialog.Dispose()
+        ClickAndAnswer(frm.tsmiConnectOneShot, Sub(dlg)
+                                                   CType(dlg, frmConnect).txtPort.Text = server.Port.ToString
+                                                   CType(dlg, frmConnect).btnOK.PerformClick()
+                                               End Sub)
         Return frm
     End Function
 
@@ -110,10 +119,20 @@ Public Class DemoTests
     End Sub
 
     <Fact>
-    Sub UsersDialogListsCardholdersAndFunctionCardsDialogOnlyFunctionCards()
+    Sub UsersDialogsNeedTheTableAndListCardholdersOrOnlyFunctionCards()
         Using server As New StandIn
-            ConnectedMain(server)
+            Dim frm As frmMain = Global.My.MyProject.Forms.frmMain
+            frm.Show()
             Try
+                ' Before connecting, Users only says that the table is not loaded.
+                Dim strPoraka As String = Nothing
+                ClickAndAnswer(frm.tsmiUsers, Sub(dlg)
+                                                  strPoraka = dlg.GetType.Name
+                                                  dlg.Close()
+                                              End Sub)
+                Assert.NotNull(strPoraka)
+                Assert.Empty(Application.OpenForms.OfType(Of frmUsers))
+                ConnectedMain(server)
                 Using dlgUsers As New frmUsers(0)
                     dlgUsers.Show()
                     Assert.Equal({"Ana Petrovska", "Ivana Stojanova", "Marko Nikolov"}, dlgUsers.dgvUsers.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString))

@@ -25,7 +25,7 @@ Public Class PROSEventClient
     End Property
     Property Username As String = "1"
     Property UserPassword As String = "1"
-    Property gdtUsers As New DataTable
+    Property gdtUsers As DataTable
     Property gdtDepartments As New DataTable
     Property gdtReaders As New DataTable
     Property gdtFO As New DataTable
