@@ -116,7 +116,7 @@ Public Class ClientTests
     End Sub
 
     <Fact>
-    Sub UsersAddedChangedAndDeletedChangeTheUsersTable()
+    Sub UsersAndDepartmentsAddedChangedAndDeletedChangeTheirTables()
         Using server As New StandIn, rec As Recorder = Connected(server)
             server.Command("user add 8 New User")
             Assert.True(StandIn.Wait(Function() rec.Client.gdtUsers.Rows.Find(8) IsNot Nothing, 10))
@@ -124,6 +124,11 @@ Public Class ClientTests
             Assert.True(StandIn.Wait(Function() rec.Client.gdtUsers.Rows.Find(8)("Name").ToString = "Renamed User", 10))
             server.Command("user delete 8")
             Assert.True(StandIn.Wait(Function() rec.Client.gdtUsers.Rows.Find(8) Is Nothing, 10))
+            server.Command("department add 3 Security")
+            server.Command("department change 1 Management")
+            server.Command("department delete 2")
+            Assert.True(StandIn.Wait(Function() rec.Client.gdtDepartments.Rows.Find(2) Is Nothing, 10))
+            Assert.Equal({"Management", "Security"}, rec.Client.gdtDepartments.Rows.Cast(Of DataRow).Select(Function(r) r("Name").ToString))
         End Using
     End Sub
 

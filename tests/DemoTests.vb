@@ -54,68 +54,63 @@ Public Class DemoTests
         Global.My.MyProject.Forms.frmConnect = Nothing
     End Sub
 
+    Private Shared Sub WithConnectedMain(ByVal subTest As Action(Of StandIn, frmMain))
+        Using server As New StandIn
+            Try
+                subTest(server, ConnectedMain(server))
+            Finally
+                CloseMain()
+            End Try
+        End Using
+    End Sub
+
     Private Shared Function Node(ByVal frm As frmMain, ByVal strKey As String) As TreeNode
         Return frm.tvSystem.Nodes.Find(strKey, True).Single
     End Function
 
     <Fact>
     Sub ConnectOneShotBuildsTheTreeAndShowsTheStates()
-        Using server As New StandIn
-            Dim frm As frmMain = ConnectedMain(server)
-            Try
-                Assert.Equal(server.Port, frm.PROSClient.EventPort)
-                Assert.Equal("Connected", frm.tssEventsConnected.Text)
-                Assert.Equal("Server version: 4.7.0.1", frm.tsslServerVersion.Text)
-                Dim tnKontroler As TreeNode = frm.tvSystem.Nodes("1").Nodes("C1")
-                Assert.Equal({"D1", "D2", "FI", "FO"}, tnKontroler.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
-                Assert.Equal({"L1", "A1"}, tnKontroler.Nodes("D1").Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
-                Assert.Equal({"I1", "I2"}, tnKontroler.Nodes("FI").Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
-                Assert.Equal({"O1", "O2"}, tnKontroler.Nodes("FO").Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
-                Assert.Equal("EWS 1003", frm.tvSystem.Nodes("2").Nodes("C3").Text)
-                Assert.True(Pump(Function() Node(frm, "D1").ImageKey = "DoorStateClosed" AndAlso Node(frm, "I2").ImageKey = "FireOFF" AndAlso
-                                     frm.tvSystem.Nodes("1").ImageKey = "PortalStateConnected"))
-            Finally
-                CloseMain()
-            End Try
-        End Using
+        WithConnectedMain(Sub(server, frm)
+                              Assert.Equal(server.Port, frm.PROSClient.EventPort)
+                              Assert.Equal("Connected", frm.tssEventsConnected.Text)
+                              Assert.Equal("Server version: 4.7.0.1", frm.tsslServerVersion.Text)
+                              Dim tnKontroler As TreeNode = frm.tvSystem.Nodes("1").Nodes("C1")
+                              Assert.Equal({"D1", "D2", "FI", "FO"}, tnKontroler.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
+                              Assert.Equal({"L1", "A1"}, tnKontroler.Nodes("D1").Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
+                              Assert.Equal({"I1", "I2"}, tnKontroler.Nodes("FI").Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
+                              Assert.Equal({"O1", "O2"}, tnKontroler.Nodes("FO").Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
+                              Assert.Equal("EWS 1003", frm.tvSystem.Nodes("2").Nodes("C3").Text)
+                              Assert.True(Pump(Function() Node(frm, "D1").ImageKey = "DoorStateClosed" AndAlso Node(frm, "I2").ImageKey = "FireOFF" AndAlso
+                                                   frm.tvSystem.Nodes("1").ImageKey = "PortalStateConnected"))
+                          End Sub)
     End Sub
 
     <Fact>
     Sub HardwareEventBecomesTheTopRowWithNamesResolved()
-        Using server As New StandIn
-            Dim frm As frmMain = ConnectedMain(server)
-            Try
-                server.Command("event 5 1 0 1 1 1234567")
-                Assert.True(Pump(Function() "CardEntered".Equals(frm.dgvEvents.Rows(0).Cells(5).Value)))
-                Assert.Equal({"Portal 1", "EWS 1001", "R1 - 1001", "", "CardEntered", "Ana Petrovska", "1234567"},
-                             frm.dgvEvents.Rows(0).Cells.Cast(Of DataGridViewCell).Skip(1).Take(7).Select(Function(c) c.Value.ToString))
-            Finally
-                CloseMain()
-            End Try
-        End Using
+        WithConnectedMain(Sub(server, frm)
+                              server.Command("event 5 1 0 1 1 1234567")
+                              Assert.True(Pump(Function() "CardEntered".Equals(frm.dgvEvents.Rows(0).Cells(5).Value)))
+                              Assert.Equal({"Portal 1", "EWS 1001", "R1 - 1001", "", "CardEntered", "Ana Petrovska", "1234567"},
+                                           frm.dgvEvents.Rows(0).Cells.Cast(Of DataGridViewCell).Skip(1).Take(7).Select(Function(c) c.Value.ToString))
+                          End Sub)
     End Sub
 
     <Fact>
     Sub MenuCommandsChangeTheIconsAndDisconnectShowsOffline()
-        Using server As New StandIn
-            Dim frm As frmMain = ConnectedMain(server)
-            Try
-                Assert.True(Pump(Function() Node(frm, "L1").ImageKey = "LockLocked"))
-                ' Events stamped in the second of the connection are older than it and change nothing.
-                Pump(Function() False, 1)
-                frm.tvSystem.SelectedNode = Node(frm, "D1")
-                frm.tsmiDoorItemLock.PerformClick()
-                Assert.True(Pump(Function() Node(frm, "L1").ImageKey = "LockBlocked"))
-                frm.tvSystem.SelectedNode = Node(frm, "O1")
-                frm.tsmiFreeOutputDisable.PerformClick()
-                Assert.True(Pump(Function() Node(frm, "O1").ImageKey = "OutputStateDisabled"))
-                frm.DisconnectToolStripMenuItem.PerformClick()
-                Assert.Equal("NotConnected", frm.tssEventsConnected.Text)
-                Assert.True(Pump(Function() Node(frm, "D1").ImageKey = "DoorStateUnknown" AndAlso frm.tvSystem.Nodes("2").ImageKey = "PortalStateDisconnected"))
-            Finally
-                CloseMain()
-            End Try
-        End Using
+        WithConnectedMain(Sub(server, frm)
+                              Assert.True(Pump(Function() Node(frm, "L1").ImageKey = "LockLocked"))
+                              ' Events stamped in the second of the connection are older than it and change nothing.
+                              Pump(Function() False, 1)
+                              frm.tvSystem.SelectedNode = Node(frm, "D1")
+                              frm.tsmiDoorItemLock.PerformClick()
+                              Assert.True(Pump(Function() Node(frm, "L1").ImageKey = "LockBlocked"))
+                              frm.tvSystem.SelectedNode = Node(frm, "O1")
+                              frm.tsmiFreeOutputDisable.PerformClick()
+                              Assert.True(Pump(Function() Node(frm, "O1").ImageKey = "OutputStateDisabled"))
+                              frm.DisconnectToolStripMenuItem.PerformClick()
+                              Assert.Equal("NotConnected", frm.tssEventsConnected.Text)
+                              Assert.True(Pump(Function() Node(frm, "D1").ImageKey = "DoorStateUnknown" AndAlso frm.tvSystem.Nodes("2").ImageKey = "PortalStateDisconnected"))
+                          End Sub)
     End Sub
 
     <Fact>
