@@ -15,6 +15,8 @@ Module EventServer
     Private ReadOnly listSesii As New List(Of Sesija)
     Private ReadOnly rndKluc As New Random
     Private blnBeacons As Boolean = True
+    ' A controller's devices: their table, the prefix of their names and the column with their number.
+    Private ReadOnly arrDeca(,) As String = {{"Readeri", "R", "Reader"}, {"Vrati", "D", "Door"}, {"FI", "I", "FI"}, {"FO", "O", "FO"}}
     ' Carried by every beacon; 8 or more tells the client that the server runs.
     Private intSostojba As Integer = 8
 
@@ -446,8 +448,8 @@ Module EventServer
                 subIspratiRed(bytKategorija, 2, row)
             Case "delete"
                 If dtTabela.TableName = "Controleri" Then
-                    For Each strDete As String In {"Readeri", "Vrati", "FI", "FO"}
-                        For Each rowDete As DataRow In dsPodatoci.Tables(strDete).Select("Controller = " & intRedBr)
+                    For d As Integer = 0 To arrDeca.GetUpperBound(0)
+                        For Each rowDete As DataRow In dsPodatoci.Tables(arrDeca(d, 0)).Select("Controller = " & intRedBr)
                             rowDete.Table.Rows.Remove(rowDete)
                         Next
                     Next
@@ -482,14 +484,15 @@ Module EventServer
         rowKontroler("PortalName") = rowPortal("Name")
         rowKontroler("Serial") = intSerial
         Dim listIDs As New List(Of Byte)
-        For Each strDete As String In {"Readeri", "Vrati", "FI", "FO"}
-            Dim dtDete As DataTable = dsPodatoci.Tables(strDete)
+        For d As Integer = 0 To arrDeca.GetUpperBound(0)
+            Dim dtDete As DataTable = dsPodatoci.Tables(arrDeca(d, 0))
             For n As Integer = 1 To 2
                 Dim intNovo As Integer = CInt(dtDete.Compute("MAX(RedBr)", "")) + 1
-                Dim rowDete As DataRow = fnNovRed(dtDete, intNovo, "RDIO"(Array.IndexOf({"Readeri", "Vrati", "FI", "FO"}, strDete)) & n & " - " & intSerial)
+                Dim rowDete As DataRow = fnNovRed(dtDete, intNovo, arrDeca(d, 1) & n & " - " & intSerial)
                 rowDete("Controller") = intRedBr
-                rowDete(If(strDete = "Readeri", "Reader", If(strDete = "Vrati", "Door", strDete))) = n
-                If strDete = "Readeri" Then rowDete("Door") = n
+                rowDete(arrDeca(d, 2)) = n
+                ' Reader n is tied to door n.
+                If dtDete.TableName = "Readeri" Then rowDete("Door") = n
                 listIDs.AddRange(BitConverter.GetBytes(intNovo))
             Next
         Next
