@@ -120,6 +120,9 @@ Public Class PROSEventClient
     Private gstrControllersName As String
     Private gintPortLargeData As Integer
     Private glistMessageForServer As New List(Of Byte)
+    ' Held by the timer thread and by callers while a message is built in glistMessageForServer
+    ' and sent.
+    Private ReadOnly gobjMessageForServerLock As New Object
     Private gintLogin As Integer
     Private glistHidePortals As New List(Of Integer)
     Private glistHideControllers As New List(Of Integer)
@@ -278,7 +281,10 @@ Public Class PROSEventClient
                 Dim dr As DataRow
                 ' listControlers and listControlersOnlineTime are parallel: the same index is the
                 ' same controller. Starting each online time at Now means events stamped before
-                ' this moment are still reported but do not change stored statuses.
+                ' this moment are still reported but do not change stored statuses. A second
+                ' Connect starts them anew from the reloaded controllers.
+                listControlers.Clear()
+                listControlersOnlineTime.Clear()
                 For Each dr In gdtControlers.Rows
                     listControlers.Add(dr.Item("RedBr"))
                     listControlersOnlineTime.Add(Now)
@@ -379,6 +385,7 @@ Public Class PROSEventClient
 
             If Not tcpclientEvents.Connected Then
                 'Ne mozat tcpclientEvents.Connectira
+                tcpclientEvents.Close()
                 tcpclientEvents = Nothing
                 Return enumConnectionStatuses.FailedToOpenEventChannel
             End If
@@ -407,30 +414,32 @@ Public Class PROSEventClient
     ''' </summary>
     Private Function fnAuthorizationEventChannel() As Integer
         Try
-            glistMessageForServer.Clear()
-            glistMessageForServer.Add(enumPocetniChar.kontrola)
-            glistMessageForServer.Add(enumPorakaOdEvvavio.daliSte)
-            Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(Username)
-            glistMessageForServer.Add(bytes.Length)
-            glistMessageForServer.AddRange(bytes)
-            bytes = System.Text.Encoding.UTF8.GetBytes(UserPassword)
-            glistMessageForServer.Add(bytes.Length)
-            glistMessageForServer.AddRange(bytes)
+            SyncLock gobjMessageForServerLock
+                glistMessageForServer.Clear()
+                glistMessageForServer.Add(enumPocetniChar.kontrola)
+                glistMessageForServer.Add(enumPorakaOdEvvavio.daliSte)
+                Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(Username)
+                glistMessageForServer.Add(bytes.Length)
+                glistMessageForServer.AddRange(bytes)
+                bytes = System.Text.Encoding.UTF8.GetBytes(UserPassword)
+                glistMessageForServer.Add(bytes.Length)
+                glistMessageForServer.AddRange(bytes)
 
-            bytes = System.Text.Encoding.UTF8.GetBytes(My.Computer.Name)
-            glistMessageForServer.Add(bytes.Length)
-            glistMessageForServer.AddRange(bytes)
-            glistMessageForServer.Add(Me.GetType.Assembly.GetName.Version.Major)
-            glistMessageForServer.Add(Me.GetType.Assembly.GetName.Version.Minor)
-            glistMessageForServer.Add(Me.GetType.Assembly.GetName.Version.Build)
-            glistMessageForServer.Add(Me.GetType.Assembly.GetName.Version.Revision)
-            Debug.Print(Me.GetType.Assembly.GetName.Version.ToString)
-            glistMessageForServer.AddRange(BitConverter.GetBytes(0))
+                bytes = System.Text.Encoding.UTF8.GetBytes(My.Computer.Name)
+                glistMessageForServer.Add(bytes.Length)
+                glistMessageForServer.AddRange(bytes)
+                glistMessageForServer.Add(Me.GetType.Assembly.GetName.Version.Major)
+                glistMessageForServer.Add(Me.GetType.Assembly.GetName.Version.Minor)
+                glistMessageForServer.Add(Me.GetType.Assembly.GetName.Version.Build)
+                glistMessageForServer.Add(Me.GetType.Assembly.GetName.Version.Revision)
+                Debug.Print(Me.GetType.Assembly.GetName.Version.ToString)
+                glistMessageForServer.AddRange(BitConverter.GetBytes(0))
 
-            ' The login request and its reply use CardNumber. Every later message uses arrayTemp
-            ' from the greeting, so nothing else can be sent or read until this reply is parsed.
-            glistMessageForServer = fnSostaviPorak(glistMessageForServer, CardNumber)
-            streamEvents.Write(glistMessageForServer.ToArray, 0, glistMessageForServer.Count)
+                ' The login request and its reply use CardNumber. Every later message uses arrayTemp
+                ' from the greeting, so nothing else can be sent or read until this reply is parsed.
+                glistMessageForServer = fnSostaviPorak(glistMessageForServer, CardNumber)
+                streamEvents.Write(glistMessageForServer.ToArray, 0, glistMessageForServer.Count)
+            End SyncLock
 
             ' Frames on both channels are: start byte Poraka, the payload length as an Int32 in
             ' BitConverter byte order, the payload, then KrajnaPoraka. A 100-byte payload is 106
@@ -561,6 +570,7 @@ Public Class PROSEventClient
 
             If Not tcpClientLargeData.Connected Then
                 'Ne mozat tcpclient LargeData.Connectira
+                tcpClientLargeData.Close()
                 tcpClientLargeData = Nothing
                 Return enumConnectionStatuses.FailedToOpenLargeDataChannel
             End If
@@ -844,10 +854,12 @@ Public Class PROSEventClient
             tmrEvents.Enabled = False
 
             'Isklucuvanje od kontroler
-            glistMessageForServer.Clear()
-            glistMessageForServer.Add(enumPocetniChar.kontrola)
-            glistMessageForServer.Add(enumPorakaOdEvvavio.Odjava)
-            fnSendCommandToServer()
+            SyncLock gobjMessageForServerLock
+                glistMessageForServer.Clear()
+                glistMessageForServer.Add(enumPocetniChar.kontrola)
+                glistMessageForServer.Add(enumPorakaOdEvvavio.Odjava)
+                fnSendCommandToServer()
+            End SyncLock
 
             System.Threading.Thread.Sleep(100)
 
@@ -991,11 +1003,13 @@ Public Class PROSEventClient
 
             ' After reconnecting, the controller online status is requested so that device states
             ' are sent again.
-            glistMessageForServer.Clear()
-            glistMessageForServer.Add(enumPocetniChar.WebEventPort)
-            glistMessageForServer.Add(enumPorakaKlientaZaEvento.ComntrollerOnlineStatus)
+            SyncLock gobjMessageForServerLock
+                glistMessageForServer.Clear()
+                glistMessageForServer.Add(enumPocetniChar.WebEventPort)
+                glistMessageForServer.Add(enumPorakaKlientaZaEvento.ComntrollerOnlineStatus)
 
-            fnSendCommandToServer()
+                fnSendCommandToServer()
+            End SyncLock
         End If
 
         ' Left off after a disconnect so the timer stays stopped.
@@ -1106,8 +1120,8 @@ Public Class PROSEventClient
     ''' <summary>
     ''' Callers build the message in glistMessageForServer, and this wraps it in place with
     ''' arrayTemp, so the list must be cleared before the next message is built. The timer thread
-    ''' and public callers share this list, so one message must be built and sent before another
-    ''' starts.
+    ''' and public callers share this list, so each caller builds and sends its message while it
+    ''' holds gobjMessageForServerLock.
     ''' </summary>
     Public Function fnSendCommandToServer() As Boolean
         Try
@@ -2171,7 +2185,7 @@ Public Class PROSEventClient
                         For Index As Integer = 0 To intFOCount - 1
                             Dim intOutput As Integer = BitConverter.ToInt32(arrData, intFOIndex)
                             Dim bytevr As Byte = arrData(intFOIndex + 4)
-                            RaiseEvent ChangedDeviceStatus(Me, New DeviceStatusArgs(enumTipNaUredFrmMapa.FO, intOutput, enumStatusiNaInputOutput.Output, bytevr))
+                            If Not glistHideOutputs.Contains(intOutput) Then RaiseEvent ChangedDeviceStatus(Me, New DeviceStatusArgs(enumTipNaUredFrmMapa.FO, intOutput, enumStatusiNaInputOutput.Output, bytevr))
                             Dim rowOutput As DataRow = Me.gdtFO.Rows.Find(intOutput)
                             If rowOutput IsNot Nothing Then
                                 If Not glistHideOutputs.Contains(intOutput) Then
@@ -2237,8 +2251,8 @@ Public Class PROSEventClient
         Try
             Select Case Me.arrEventFromServer(1)
                 Case 85 'Check online controlers
-                    For Each lngTime As Date In listControlersOnlineTime
-                        lngTime = Now
+                    For intIndex As Integer = 0 To listControlersOnlineTime.Count - 1
+                        listControlersOnlineTime(intIndex) = Now
                     Next
                     RaiseEvent ChangedDeviceStatus(sender:=Me, e:=New DeviceStatusArgs(tipNaDevice:=enumTipNaUredFrmMapa.CheckController, indeksNaDevice:=0, TipNaStatus:=0, nastan:=Me.arrEventFromServer(1)))
                 Case 86 ' Offline each device
@@ -2359,10 +2373,12 @@ Public Class PROSEventClient
     ''' </summary>
     Public Function RefreshDevicesStatus() As Boolean
         Try
-            glistMessageForServer.Clear()
-            glistMessageForServer.Add(enumPocetniChar.WebEventPort)
-            glistMessageForServer.Add(enumPorakaKlientaZaEvento.ComntrollerOnlineStatus)
-            fnSendCommandToServer()
+            SyncLock gobjMessageForServerLock
+                glistMessageForServer.Clear()
+                glistMessageForServer.Add(enumPocetniChar.WebEventPort)
+                glistMessageForServer.Add(enumPorakaKlientaZaEvento.ComntrollerOnlineStatus)
+                fnSendCommandToServer()
+            End SyncLock
             Return True
         Catch ex As Exception
             Return False
@@ -2398,14 +2414,16 @@ Public Class PROSEventClient
                     Return 5
             End Select
 
-            glistMessageForServer.Clear()
-            glistMessageForServer.Add(ItemType)
-            glistMessageForServer.Add(Command)
+            SyncLock gobjMessageForServerLock
+                glistMessageForServer.Clear()
+                glistMessageForServer.Add(ItemType)
+                glistMessageForServer.Add(Command)
 
-            glistMessageForServer.AddRange(BitConverter.GetBytes(ItemID))
-            If Not fnSendCommandToServer() Then
-                Return 0
-            End If
+                glistMessageForServer.AddRange(BitConverter.GetBytes(ItemID))
+                If Not fnSendCommandToServer() Then
+                    Return 0
+                End If
+            End SyncLock
             Return 3
         Catch ex As Exception
             Return 4
@@ -2450,6 +2468,7 @@ Public Class PROSEventClient
                     gdtUsers.Dispose()
                 End If
                 tmrEvents.Dispose()
+                RemoveHandler Application.ApplicationExit, AddressOf OnApplicationExit
 
                 If Not IsNothing(tcpclientEvents) Then
                     tcpclientEvents.Close()
