@@ -114,6 +114,28 @@ Public Class DemoTests
     End Sub
 
     <Fact>
+    Sub ConfigurationChangesBecomeRowsAndDevicesWithoutNodesAreSkipped()
+        WithConnectedMain(Sub(server, frm)
+                              Assert.True(Pump(Function() Node(frm, "D1").ImageKey = "DoorStateClosed"))
+                              server.Command("portal add 5 Portal 5")
+                              server.Command("controller add 4 5 EWS 1004")
+                              Assert.True(Pump(Function() "Controller 4 Added".Equals(frm.dgvEvents.Rows(0).Cells(5).Value)))
+                              Assert.Equal("Portal 5 Added", frm.dgvEvents.Rows(1).Cells(5).Value)
+                              ' Portal 5 and the doors of controller 4 have no nodes; the snapshot goes on past them.
+                              server.Command("controller offline 1")
+                              Assert.True(Pump(Function() Node(frm, "D1").ImageKey = "DoorStateUnknown"))
+                              server.Command("controller online 1")
+                              frm.PROSClient.RefreshDevicesStatus()
+                              Assert.True(Pump(Function() Node(frm, "D1").ImageKey = "DoorStateClosed"))
+                              ' A door event without a node still becomes a row.
+                              Pump(Function() False, 1)
+                              server.Command("event 136 4 7")
+                              Assert.True(Pump(Function() "DoorBlocked".Equals(frm.dgvEvents.Rows(0).Cells(5).Value)))
+                              Assert.Equal("D1 - 1004", frm.dgvEvents.Rows(0).Cells(4).Value)
+                          End Sub)
+    End Sub
+
+    <Fact>
     Sub UsersDialogsNeedTheTableAndListCardholdersOrOnlyFunctionCards()
         Using server As New StandIn
             Dim frm As frmMain = Global.My.MyProject.Forms.frmMain

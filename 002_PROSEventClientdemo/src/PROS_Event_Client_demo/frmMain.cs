@@ -410,7 +410,7 @@ namespace PROS_Event_Client_Demo
                 System.Drawing.Image imgTemp;
                 // The generic user icon is the default. It is only replaced when the user row has
                 // a photo.
-                imgTemp = this.ilIkoni.Images["Users.ico"];
+                imgTemp = this.ilIkoni.Images["User"];
 
                 if (User > 0)
                 {
@@ -513,18 +513,23 @@ namespace PROS_Event_Client_Demo
             {
                 // portal
                 case Constants.DeviceTypes.Portal:
-                    switch (Status)
+                    // A portal added after the tree was built has no node, and the update is
+                    // then skipped.
+                    if (tvSystem.Nodes[DeviceID.ToString()] != null)
                     {
-                        case Constants.PortalStatus.Disconnected:
-                            // Portal nodes are root nodes keyed by the bare id, so a direct
-                            // indexer is used here and not Find.
-                            this.tvSystem.Nodes[DeviceID.ToString()].ImageKey = "PortalStateDisconnected";
-                            tvSystem.Nodes[DeviceID.ToString()].SelectedImageKey = "PortalStateDisconnected";
-                            break;
-                        case Constants.PortalStatus.Connected:
-                            this.tvSystem.Nodes[DeviceID.ToString()].ImageKey = "PortalStateConnected";
-                            tvSystem.Nodes[DeviceID.ToString()].SelectedImageKey = "PortalStateConnected";
-                            break;
+                        switch (Status)
+                        {
+                            case Constants.PortalStatus.Disconnected:
+                                // Portal nodes are root nodes keyed by the bare id, so a direct
+                                // indexer is used here and not Find.
+                                this.tvSystem.Nodes[DeviceID.ToString()].ImageKey = "PortalStateDisconnected";
+                                tvSystem.Nodes[DeviceID.ToString()].SelectedImageKey = "PortalStateDisconnected";
+                                break;
+                            case Constants.PortalStatus.Connected:
+                                this.tvSystem.Nodes[DeviceID.ToString()].ImageKey = "PortalStateConnected";
+                                tvSystem.Nodes[DeviceID.ToString()].SelectedImageKey = "PortalStateConnected";
+                                break;
+                        }
                     }
                     break;
                 // kontroler
@@ -557,68 +562,77 @@ namespace PROS_Event_Client_Demo
                         case Constants.DeviceDoorItems.Door:
                             // Door, lock and alarm statuses share DeviceType Door. Item selects
                             // which child node changes, and all three use the same DeviceID.
-                            TreeNode door_node = tvSystem.Nodes.Find("D" + DeviceID.ToString(), true).First();
-                            switch (Status)
+                            TreeNode door_node = tvSystem.Nodes.Find("D" + DeviceID.ToString(), true).FirstOrDefault();
+                            if (door_node != null)
                             {
-                                case Constants.DeviceDoorStatus.DoorClosed:
-                                    door_node.ImageKey = "DoorStateClosed";
-                                    door_node.SelectedImageKey = "DoorStateClosed";
-                                    break;
-                                case Constants.DeviceDoorStatus.DoorOpened:
-                                    door_node.ImageKey = "DoorStateOpen";
-                                    door_node.SelectedImageKey = "DoorStateOpen";
-                                    break;
-                                case Constants.DeviceDoorStatus.DoorUnknown:
-                                    door_node.ImageKey = "DoorStateUnknown";
-                                    door_node.SelectedImageKey = "DoorStateUnknown";
-                                    break;
+                                switch (Status)
+                                {
+                                    case Constants.DeviceDoorStatus.DoorClosed:
+                                        door_node.ImageKey = "DoorStateClosed";
+                                        door_node.SelectedImageKey = "DoorStateClosed";
+                                        break;
+                                    case Constants.DeviceDoorStatus.DoorOpened:
+                                        door_node.ImageKey = "DoorStateOpen";
+                                        door_node.SelectedImageKey = "DoorStateOpen";
+                                        break;
+                                    case Constants.DeviceDoorStatus.DoorUnknown:
+                                        door_node.ImageKey = "DoorStateUnknown";
+                                        door_node.SelectedImageKey = "DoorStateUnknown";
+                                        break;
+                                }
                             }
                             break;
                         // lock vrat
                         case Constants.DeviceDoorItems.Lock:
-                            TreeNode lock_node = tvSystem.Nodes.Find("L" + DeviceID.ToString(), true).First();
-                            switch (Status)
+                            TreeNode lock_node = tvSystem.Nodes.Find("L" + DeviceID.ToString(), true).FirstOrDefault();
+                            if (lock_node != null)
                             {
-                                case Constants.DeviceDoorLockStatus.LockLocked:
-                                    lock_node.ImageKey = "LockLocked";
-                                    lock_node.SelectedImageKey = "LockLocked";
-                                    break;
-                                case Constants.DeviceDoorLockStatus.LockUnlocked:
-                                    lock_node.ImageKey = "LockUnlocked";
-                                    lock_node.SelectedImageKey = "LockUnlocked";
-                                    break;
-                                case Constants.DeviceDoorLockStatus.LockUnknown:
-                                    lock_node.ImageKey = "LockUnknown";
-                                    lock_node.SelectedImageKey = "LockUnknown";
-                                    break;
-                                case Constants.DeviceDoorLockStatus.LockBlocked:
-                                    lock_node.ImageKey = "LockBlocked";
-                                    lock_node.SelectedImageKey = "LockBlocked";
-                                    break;
+                                switch (Status)
+                                {
+                                    case Constants.DeviceDoorLockStatus.LockLocked:
+                                        lock_node.ImageKey = "LockLocked";
+                                        lock_node.SelectedImageKey = "LockLocked";
+                                        break;
+                                    case Constants.DeviceDoorLockStatus.LockUnlocked:
+                                        lock_node.ImageKey = "LockUnlocked";
+                                        lock_node.SelectedImageKey = "LockUnlocked";
+                                        break;
+                                    case Constants.DeviceDoorLockStatus.LockUnknown:
+                                        lock_node.ImageKey = "LockUnknown";
+                                        lock_node.SelectedImageKey = "LockUnknown";
+                                        break;
+                                    case Constants.DeviceDoorLockStatus.LockBlocked:
+                                        lock_node.ImageKey = "LockBlocked";
+                                        lock_node.SelectedImageKey = "LockBlocked";
+                                        break;
+                                }
                             }
 
                             break;
                         // alarm vrat
                         case Constants.DeviceDoorItems.Alarm:
-                            TreeNode alarm_node = tvSystem.Nodes.Find("A" + DeviceID.ToString(), true).First();
-                            switch (Status)
+                            TreeNode alarm_node = tvSystem.Nodes.Find("A" + DeviceID.ToString(), true).FirstOrDefault();
+                            if (alarm_node != null)
                             {
-                                case Constants.DeviceDoorAlarmStatus.AlarmDoorForced:
-                                    alarm_node.ImageKey = "AlarmDoorForced";
-                                    alarm_node.SelectedImageKey = "AlarmDoorForced";
-                                    break;
-                                case Constants.DeviceDoorAlarmStatus.AlarmNormal:
-                                    alarm_node.ImageKey = "AlarmNormal";
-                                    alarm_node.SelectedImageKey = "AlarmNormal";
-                                    break;
-                                case Constants.DeviceDoorAlarmStatus.AlarmLeftOpen:
-                                    alarm_node.ImageKey = "AlarmLeftOpen";
-                                    alarm_node.SelectedImageKey = "AlarmLeftOpen";
-                                    break;
-                                case Constants.DeviceDoorAlarmStatus.AlarmOpenTooLong:
-                                    alarm_node.ImageKey = "AlarmOpenTooLong";
-                                    alarm_node.SelectedImageKey = "AlarmOpenTooLong";
-                                    break;
+                                switch (Status)
+                                {
+                                    case Constants.DeviceDoorAlarmStatus.AlarmDoorForced:
+                                        alarm_node.ImageKey = "AlarmDoorForced";
+                                        alarm_node.SelectedImageKey = "AlarmDoorForced";
+                                        break;
+                                    case Constants.DeviceDoorAlarmStatus.AlarmNormal:
+                                        alarm_node.ImageKey = "AlarmNormal";
+                                        alarm_node.SelectedImageKey = "AlarmNormal";
+                                        break;
+                                    case Constants.DeviceDoorAlarmStatus.AlarmLeftOpen:
+                                        alarm_node.ImageKey = "AlarmLeftOpen";
+                                        alarm_node.SelectedImageKey = "AlarmLeftOpen";
+                                        break;
+                                    case Constants.DeviceDoorAlarmStatus.AlarmOpenTooLong:
+                                        alarm_node.ImageKey = "AlarmOpenTooLong";
+                                        alarm_node.SelectedImageKey = "AlarmOpenTooLong";
+                                        break;
+                                }
                             }
                             break;
                     }

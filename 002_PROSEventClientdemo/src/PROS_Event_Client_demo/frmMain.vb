@@ -344,7 +344,7 @@ Public Class frmMain
 
             ' This default icon stays in place when there is no user, the user is unknown, or the
             ' Foto column is DBNull.
-            Dim EventImage As Image = Me.ilIkoni.Images("Users.ico")
+            Dim EventImage As Image = Me.ilIkoni.Images("User")
             If (CBool(User > 0)) Then
                 Dim drTemp = PROSClient.gdtUsers.Rows.Find(User)
                 If Not (drTemp Is Nothing) Then
@@ -421,15 +421,18 @@ Public Class frmMain
             Case PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypePortal
 
                 ' Portal nodes are top-level nodes, so they are indexed directly on tvSystem.Nodes
-                ' with no prefix.
-                Select Case Status
-                    Case PROS_Event_Client_DLL.Constants.PortalStates.PortalStateDisconnected
-                        tvSystem.Nodes(DeviceID.ToString).ImageKey = "PortalStateDisconnected"
-                        tvSystem.Nodes(DeviceID.ToString).SelectedImageKey = "PortalStateDisconnected"
-                    Case PROS_Event_Client_DLL.Constants.PortalStates.PortalStateConnected
-                        tvSystem.Nodes(DeviceID.ToString).ImageKey = "PortalStateConnected"
-                        tvSystem.Nodes(DeviceID.ToString).SelectedImageKey = "PortalStateConnected"
-                End Select
+                ' with no prefix. A portal added after the tree was built has no node, and the
+                ' update is then skipped.
+                If Not tvSystem.Nodes(DeviceID.ToString) Is Nothing Then
+                    Select Case Status
+                        Case PROS_Event_Client_DLL.Constants.PortalStates.PortalStateDisconnected
+                            tvSystem.Nodes(DeviceID.ToString).ImageKey = "PortalStateDisconnected"
+                            tvSystem.Nodes(DeviceID.ToString).SelectedImageKey = "PortalStateDisconnected"
+                        Case PROS_Event_Client_DLL.Constants.PortalStates.PortalStateConnected
+                            tvSystem.Nodes(DeviceID.ToString).ImageKey = "PortalStateConnected"
+                            tvSystem.Nodes(DeviceID.ToString).SelectedImageKey = "PortalStateConnected"
+                    End Select
+                End If
 
             Case PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypeController
 
@@ -452,56 +455,63 @@ Public Class frmMain
             Case PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypeDoor
 
                 ' For doors, Item selects which of the three nodes (D, L or A) gets the new icon.
+                ' A door added after the tree was built has no nodes, and the update is then skipped.
                 Select Case Item
                     Case PROS_Event_Client_DLL.Constants.ItemTypes.ItemTypeDoorStatus
-                        Dim curNode As TreeNode = tvSystem.Nodes.Find("D" & DeviceID.ToString, True).First
-                        Select Case Status
-                            Case PROS_Event_Client_DLL.Constants.DoorStates.DoorStateClosed
-                                curNode.ImageKey = "DoorStateClosed"
-                                curNode.SelectedImageKey = "DoorStateClosed"
-                            Case PROS_Event_Client_DLL.Constants.DoorStates.DoorStateOpen
-                                curNode.ImageKey = "DoorStateOpen"
-                                curNode.SelectedImageKey = "DoorStateOpen"
-                            Case PROS_Event_Client_DLL.Constants.DoorStates.DoorStateNotConfigured
-                                curNode.ImageKey = "DoorStateUnknown"
-                                curNode.SelectedImageKey = "DoorStateUnknown"
-                        End Select
+                        Dim curNode As TreeNode = tvSystem.Nodes.Find("D" & DeviceID.ToString, True).FirstOrDefault
+                        If Not curNode Is Nothing Then
+                            Select Case Status
+                                Case PROS_Event_Client_DLL.Constants.DoorStates.DoorStateClosed
+                                    curNode.ImageKey = "DoorStateClosed"
+                                    curNode.SelectedImageKey = "DoorStateClosed"
+                                Case PROS_Event_Client_DLL.Constants.DoorStates.DoorStateOpen
+                                    curNode.ImageKey = "DoorStateOpen"
+                                    curNode.SelectedImageKey = "DoorStateOpen"
+                                Case PROS_Event_Client_DLL.Constants.DoorStates.DoorStateNotConfigured
+                                    curNode.ImageKey = "DoorStateUnknown"
+                                    curNode.SelectedImageKey = "DoorStateUnknown"
+                            End Select
+                        End If
 
                     Case PROS_Event_Client_DLL.Constants.ItemTypes.ItemTypeDoorLockStatus
 
-                        Dim curNode As TreeNode = tvSystem.Nodes.Find("L" & DeviceID.ToString, True).First
-                        Select Case Status
-                            Case PROS_Event_Client_DLL.Constants.LockStates.LockStateLocked
-                                curNode.ImageKey = "LockLocked"
-                                curNode.SelectedImageKey = "LockLocked"
-                            Case PROS_Event_Client_DLL.Constants.LockStates.LockStateUnlocked
-                                curNode.ImageKey = "LockUnlocked"
-                                curNode.SelectedImageKey = "LockUnlocked"
-                            Case PROS_Event_Client_DLL.Constants.LockStates.LockStateNotConfigured
-                                curNode.ImageKey = "LockUnknown"
-                                curNode.SelectedImageKey = "LockUnknown"
-                            Case PROS_Event_Client_DLL.Constants.LockStates.LockStateBlocked
-                                curNode.ImageKey = "LockBlocked"
-                                curNode.SelectedImageKey = "LockBlocked"
-                        End Select
+                        Dim curNode As TreeNode = tvSystem.Nodes.Find("L" & DeviceID.ToString, True).FirstOrDefault
+                        If Not curNode Is Nothing Then
+                            Select Case Status
+                                Case PROS_Event_Client_DLL.Constants.LockStates.LockStateLocked
+                                    curNode.ImageKey = "LockLocked"
+                                    curNode.SelectedImageKey = "LockLocked"
+                                Case PROS_Event_Client_DLL.Constants.LockStates.LockStateUnlocked
+                                    curNode.ImageKey = "LockUnlocked"
+                                    curNode.SelectedImageKey = "LockUnlocked"
+                                Case PROS_Event_Client_DLL.Constants.LockStates.LockStateNotConfigured
+                                    curNode.ImageKey = "LockUnknown"
+                                    curNode.SelectedImageKey = "LockUnknown"
+                                Case PROS_Event_Client_DLL.Constants.LockStates.LockStateBlocked
+                                    curNode.ImageKey = "LockBlocked"
+                                    curNode.SelectedImageKey = "LockBlocked"
+                            End Select
+                        End If
 
                     Case PROS_Event_Client_DLL.Constants.ItemTypes.ItemTypeDoorAlarmStatus
 
-                        Dim curNode As TreeNode = tvSystem.Nodes.Find("A" & DeviceID.ToString, True).First
-                        Select Case Status
-                            Case PROS_Event_Client_DLL.Constants.AlarmStates.AlarmStateDoorForced
-                                curNode.ImageKey = "AlarmDoorForced"
-                                curNode.SelectedImageKey = "AlarmDoorForced"
-                            Case PROS_Event_Client_DLL.Constants.AlarmStates.AlarmStateNormal
-                                curNode.ImageKey = "AlarmNormal"
-                                curNode.SelectedImageKey = "AlarmNormal"
-                            Case PROS_Event_Client_DLL.Constants.AlarmStates.AlarmStateOpenDelayed
-                                curNode.ImageKey = "AlarmLeftOpen"
-                                curNode.SelectedImageKey = "AlarmLeftOpen"
-                            Case PROS_Event_Client_DLL.Constants.AlarmStates.AlarmStateOpenTooLong
-                                curNode.ImageKey = "AlarmOpenTooLong"
-                                curNode.SelectedImageKey = "AlarmOpenTooLong"
-                        End Select
+                        Dim curNode As TreeNode = tvSystem.Nodes.Find("A" & DeviceID.ToString, True).FirstOrDefault
+                        If Not curNode Is Nothing Then
+                            Select Case Status
+                                Case PROS_Event_Client_DLL.Constants.AlarmStates.AlarmStateDoorForced
+                                    curNode.ImageKey = "AlarmDoorForced"
+                                    curNode.SelectedImageKey = "AlarmDoorForced"
+                                Case PROS_Event_Client_DLL.Constants.AlarmStates.AlarmStateNormal
+                                    curNode.ImageKey = "AlarmNormal"
+                                    curNode.SelectedImageKey = "AlarmNormal"
+                                Case PROS_Event_Client_DLL.Constants.AlarmStates.AlarmStateOpenDelayed
+                                    curNode.ImageKey = "AlarmLeftOpen"
+                                    curNode.SelectedImageKey = "AlarmLeftOpen"
+                                Case PROS_Event_Client_DLL.Constants.AlarmStates.AlarmStateOpenTooLong
+                                    curNode.ImageKey = "AlarmOpenTooLong"
+                                    curNode.SelectedImageKey = "AlarmOpenTooLong"
+                            End Select
+                        End If
 
                 End Select
 

@@ -146,6 +146,7 @@ namespace PROS_Event_Client_Demo
             catch (Exception ex)
             {
                 System.Diagnostics.Debug.Print(System.DateTime.Now.TimeOfDay.ToString() + " Error in frmUsers/subLoadUsers: " + ex.Message);
+                MessageBox.Show("Error in frmUsers/subLoadUsers: " + ex.Message);
             }
         }
 
@@ -197,7 +198,8 @@ namespace PROS_Event_Client_Demo
                         else
                             lblDepartmentName.Text = rowDepartmentSelected["Name"].ToString();
 
-                        //Import photo and put it into the form
+                        //Import photo and put it into the form; the previous photo is released once replaced
+                        Image imgOld = picFoto.Image;
                         if (rowUserSelected["Foto"].Equals(DBNull.Value))
                         {
                             picFoto.Image = null;
@@ -206,6 +208,7 @@ namespace PROS_Event_Client_Demo
                         {
                             picFoto.Image = modFunctions.fnImageFromBytes(((byte[])rowUserSelected["Foto"]));
                         }
+                        if (imgOld != null) imgOld.Dispose();
 
                         //sync the detail tab1 and tab2
                         //tab1

@@ -48,6 +48,7 @@ Public Class frmUsers
             dgvUsers_CellEnter(Nothing, Nothing)
         Catch ex As Exception
             Debug.Print(Now.TimeOfDay.ToString & " Error in frmUsers/subLoadUsers: " & ex.Message)
+            MsgBox("Error in frmUsers/subLoadUsers: " & ex.Message)
         End Try
     End Sub
 
@@ -87,11 +88,14 @@ Public Class frmUsers
                         lblDepartmentName.Text = rowDep("Name").ToString
                     End If
 
+                    ' The previous user's photo is released once it is replaced.
+                    Dim imgOld As Image = picFoto.Image
                     If IsNothing(rowUserSelected("Foto")) OrElse IsDBNull(rowUserSelected("Foto")) Then
                         picFoto.Image = Nothing
                     Else
                         picFoto.Image = modFunctions.fnImageFromBytes(rowUserSelected("Foto"))
                     End If
+                    If imgOld IsNot Nothing Then imgOld.Dispose()
 
                     ' Each text box is filled from the gdtUsers column with the same name, so
                     ' renaming a Detail box without a matching column throws on selection.
