@@ -1003,13 +1003,7 @@ Public Class PROSEventClient
 
             ' After reconnecting, the controller online status is requested so that device states
             ' are sent again.
-            SyncLock gobjMessageForServerLock
-                glistMessageForServer.Clear()
-                glistMessageForServer.Add(enumPocetniChar.WebEventPort)
-                glistMessageForServer.Add(enumPorakaKlientaZaEvento.ComntrollerOnlineStatus)
-
-                fnSendCommandToServer()
-            End SyncLock
+            RefreshDevicesStatus()
         End If
 
         ' Left off after a disconnect so the timer stays stopped.
