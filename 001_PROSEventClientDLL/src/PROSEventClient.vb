@@ -2179,7 +2179,7 @@ Public Class PROSEventClient
                         For Index As Integer = 0 To intFOCount - 1
                             Dim intOutput As Integer = BitConverter.ToInt32(arrData, intFOIndex)
                             Dim bytevr As Byte = arrData(intFOIndex + 4)
-                            If Not glistHideOutputs.Contains(intOutput) Then RaiseEvent ChangedDeviceStatus(Me, New DeviceStatusArgs(enumTipNaUredFrmMapa.FO, intOutput, enumStatusiNaInputOutput.Output, bytevr))
+                            RaiseEvent ChangedDeviceStatus(Me, New DeviceStatusArgs(enumTipNaUredFrmMapa.FO, intOutput, enumStatusiNaInputOutput.Output, bytevr))
                             Dim rowOutput As DataRow = Me.gdtFO.Rows.Find(intOutput)
                             If rowOutput IsNot Nothing Then
                                 If Not glistHideOutputs.Contains(intOutput) Then
