@@ -42,7 +42,7 @@ Public Class PROSEventClient
             _ServerVersion = value
         End Set
     End Property
-    Private _ConnectionState As Integer = 1
+    Private _ConnectionState As Integer = enumConnectionStatuses.NotConnected
     Property ConnectionState As Integer
         Get
             Return _ConnectionState
@@ -603,13 +603,14 @@ Public Class PROSEventClient
 
                 Select Case i
                     'Vcituvanje vo tabeli i informacii
-                    Case 2, 3, 4, 5, 6, 8, 9, 11, 17
+                    Case enumTipNaTabela.Portali, enumTipNaTabela.Controleri, enumTipNaTabela.Vrati, enumTipNaTabela.Readeri, enumTipNaTabela.FI,
+                         enumTipNaTabela.FO, enumTipNaTabela.Oddeluvanja, enumTipNaTabela.Operatori, enumTipNaTabela.Useri
                         Debug.Print(Now.TimeOfDay.ToString & " Receiving table..." & i.ToString)
                         glistMessageForServer.Clear()
                         glistMessageForServer.Add(enumPocetniChar.Baraj)
                         glistMessageForServer.Add(CByte(i))
                         Select Case i
-                            Case 17
+                            Case enumTipNaTabela.Useri
                                 ' The request for table 17 carries an extra Int32 zero.
                                 glistMessageForServer.AddRange(BitConverter.GetBytes(0))
                         End Select
@@ -1359,7 +1360,7 @@ Public Class PROSEventClient
     Private Sub subObrabotiPortal()
         Try
             Select Case arrEventFromServer(1)
-                Case 1 'Add Portal
+                Case enumBrisiEditAdd.Add
                     gintPortal = BitConverter.ToInt32(arrEventFromServer, 6)
 
                     Dim rowPortal As DataRow = Me.gdtPortals.Rows.Find(gintPortal)
@@ -1380,7 +1381,7 @@ Public Class PROSEventClient
                                                                                          redBr:=gintPortal))
                     End If
 
-                Case 3 'Delete Portal
+                Case enumBrisiEditAdd.Delete
                     gintPortal = BitConverter.ToInt32(arrEventFromServer, 6)
 
                     Dim rowPortal As DataRow = Me.gdtPortals.Rows.Find(gintPortal)
@@ -1423,13 +1424,13 @@ Public Class PROSEventClient
         Try
             Dim intTemp As Integer
             Select Case Me.arrEventFromServer(1)
-                Case 1 'Add EWS
+                Case enumBrisiEditAdd.Add
                     subEWS_ADD(Me.arrEventFromServer)
 
-                Case 2 'Change EWS
+                Case enumBrisiEditAdd.Edit
                     subEWS_CHANGE(Me.arrEventFromServer)
 
-                Case 3 'Delete EWS
+                Case enumBrisiEditAdd.Delete
                     Dim intKontroler As Integer = 0
                     intKontroler = BitConverter.ToInt32(arrEventFromServer, 6)
 
@@ -1443,7 +1444,7 @@ Public Class PROSEventClient
 
                 ' Refreshing the online time means events stamped before this moment still raise
                 ' HardwareEvent but no longer change stored statuses.
-                Case 30
+                Case enumStatusiNaController.Online
                     intTemp = BitConverter.ToInt32(arrEventFromServer, 2)
                     Dim intIndex As Integer = listControlers.IndexOf(intTemp)
                     If intIndex > -1 AndAlso intIndex < listControlersOnlineTime.Count Then
@@ -1452,15 +1453,15 @@ Public Class PROSEventClient
                     Dim rowKontroler As DataRow = Me.gdtControlers.Rows.Find(intTemp)
                     If Not IsNothing(rowKontroler) Then
                         If Not glistHideControllers.Contains(intTemp) Then
-                            RaiseEvent ChangedDeviceStatus(sender:=Me, e:=New DeviceStatusArgs(tipNaDevice:=enumTipNaUredFrmMapa.Kontroler, indeksNaDevice:=intTemp, TipNaStatus:=enumStatusiNaController.Online, nastan:=30))
+                            RaiseEvent ChangedDeviceStatus(sender:=Me, e:=New DeviceStatusArgs(tipNaDevice:=enumTipNaUredFrmMapa.Kontroler, indeksNaDevice:=intTemp, TipNaStatus:=enumStatusiNaController.Online, nastan:=enumStatusiNaController.Online))
                         End If
                     End If
-                Case 31
+                Case enumStatusiNaController.Offline
                     intTemp = BitConverter.ToInt32(arrEventFromServer, 2)
                     Dim rowKontroler As DataRow = Me.gdtControlers.Rows.Find(intTemp)
                     If Not IsNothing(rowKontroler) Then
                         If Not glistHideControllers.Contains(intTemp) Then
-                            RaiseEvent ChangedDeviceStatus(sender:=Me, e:=New DeviceStatusArgs(tipNaDevice:=enumTipNaUredFrmMapa.Kontroler, indeksNaDevice:=intTemp, TipNaStatus:=enumStatusiNaController.Online, nastan:=31))
+                            RaiseEvent ChangedDeviceStatus(sender:=Me, e:=New DeviceStatusArgs(tipNaDevice:=enumTipNaUredFrmMapa.Kontroler, indeksNaDevice:=intTemp, TipNaStatus:=enumStatusiNaController.Online, nastan:=enumStatusiNaController.Offline))
                             subSetControllerChildsOffline(intTemp)
                         End If
                     End If
@@ -1770,7 +1771,7 @@ Public Class PROSEventClient
     Private Sub subObrabotiDoor()
         Try
             Select Case arrEventFromServer(1)
-                Case 2 'Change 
+                Case enumBrisiEditAdd.Edit
 
                     inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim tempData(inDataRowSize - 1) As Byte
@@ -1811,7 +1812,7 @@ Public Class PROSEventClient
     Private Sub subObrabotiReader()
         Try
             Select Case Me.arrEventFromServer(1)
-                Case 2 'Change
+                Case enumBrisiEditAdd.Edit
 
                     inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim tempData(inDataRowSize - 1) As Byte
@@ -1850,7 +1851,7 @@ Public Class PROSEventClient
     Private Sub subObrabotiInput()
         Try
             Select Case arrEventFromServer(1)
-                Case 2 'Change
+                Case enumBrisiEditAdd.Edit
 
                     inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim tempData(inDataRowSize - 1) As Byte
@@ -1890,7 +1891,7 @@ Public Class PROSEventClient
     Private Sub subObrabotiOutput()
         Try
             Select Case arrEventFromServer(1)
-                Case 2 'Change
+                Case enumBrisiEditAdd.Edit
 
                     inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim tempData(inDataRowSize - 1) As Byte
@@ -1930,7 +1931,7 @@ Public Class PROSEventClient
     Private Sub subObrabotiDepartment()
         Try
             Select Case arrEventFromServer(1)
-                Case 1 'Add
+                Case enumBrisiEditAdd.Add
 
                     inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim tempData(inDataRowSize - 1) As Byte
@@ -1942,7 +1943,7 @@ Public Class PROSEventClient
                         gdtDepartments.Rows.Add(dataOsnovna)
                     End If
 
-                Case 2 'Change
+                Case enumBrisiEditAdd.Edit
 
                     inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim tempData(inDataRowSize - 1) As Byte
@@ -1956,7 +1957,7 @@ Public Class PROSEventClient
                             rowDepartment("Name") = dataOsnovna("Name")
                         End If
                     End If
-                Case 3 'Delete
+                Case enumBrisiEditAdd.Delete
                     Dim intTemp As Integer = 0
 
                     Dim index As Integer = 0
@@ -1985,7 +1986,7 @@ Public Class PROSEventClient
     Private Sub subObrabotiOperator()
         Try
             Select Case Me.arrEventFromServer(1)
-                Case 2 ' Change Data
+                Case enumBrisiEditAdd.Edit
 
                     inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim tempData(inDataRowSize - 1) As Byte
@@ -2000,7 +2001,7 @@ Public Class PROSEventClient
                         End If
                     End If
 
-                Case 3 ' Delete
+                Case enumBrisiEditAdd.Delete
                     Dim intTemp As Integer = 0
 
                     Dim index As Integer = 0
@@ -2027,7 +2028,7 @@ Public Class PROSEventClient
     Private Sub subObrabotiUser()
         Try
             Select Case Me.arrEventFromServer(1)
-                Case 2 ' Change Data
+                Case enumBrisiEditAdd.Edit
 
                     inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim tempData(inDataRowSize - 1) As Byte
@@ -2043,7 +2044,7 @@ Public Class PROSEventClient
                         End If
                     End If
 
-                Case 1 ' Add User
+                Case enumBrisiEditAdd.Add
                     inDataRowSize = arrEventFromServer(6) + (CInt(arrEventFromServer(7)) << 8)
                     Dim tempData(inDataRowSize - 1) As Byte
 
@@ -2054,7 +2055,7 @@ Public Class PROSEventClient
                         Me.gdtUsers.Rows.Add(rowUser)
                     End If
 
-                Case 3 ' Delete User
+                Case enumBrisiEditAdd.Delete
 
                     Dim intTemp As Integer = BitConverter.ToInt32(arrEventFromServer, 6)
 
@@ -2224,7 +2225,7 @@ Public Class PROSEventClient
                     If Not IsNothing(rowKontroler) Then
                         If Not glistHideControllers.Contains(intController) Then
                             RaiseEvent ChangedDeviceStatus(sender:=Me, e:=New DeviceStatusArgs(tipNaDevice:=enumTipNaUredFrmMapa.Kontroler, indeksNaDevice:=intController, TipNaStatus:=enumStatusiNaController.Online, nastan:=(arrData(intIndex + 4))))
-                            If arrData(intIndex + 4) = 31 Then
+                            If arrData(intIndex + 4) = enumStatusiNaController.Offline Then
                                 subSetControllerChildsOffline(intController)
                             End If
                         End If
@@ -2334,23 +2335,22 @@ Public Class PROSEventClient
     End Sub
 
     ''' <summary>
-    ''' A door status of 3, or a lock or alarm status of 4, keeps the stored value; any other value
-    ''' is written. Callers pass the NoChange members to leave a field alone, which holds only while
-    ''' those members equal these numbers.
+    ''' A NoChange status (door 3, lock or alarm 4) keeps the stored value; any other value is
+    ''' written.
     ''' </summary>
     Private Sub subSetDoorStatus(ByVal rowDoor As DataRow, ByVal dstatus As Byte, ByVal lstatus As Byte, ByVal astatus As Byte)
         Try
-            If dstatus = 3 Then
+            If dstatus = enumDoorStatuses.NoChange Then
                 dstatus = rowDoor("DoorStatus")
             Else
                 rowDoor("DoorStatus") = dstatus
             End If
-            If lstatus = 4 Then
+            If lstatus = enumDoorLockStatuses.NoChange Then
                 lstatus = rowDoor("LockStatus")
             Else
                 rowDoor("LockStatus") = lstatus
             End If
-            If astatus = 4 Then
+            If astatus = enumDoorAlarmStatuses.NoChange Then
                 astatus = rowDoor("Alarm")
             Else
                 rowDoor("Alarm") = astatus
@@ -2388,7 +2388,7 @@ Public Class PROSEventClient
     Public Function SendCommand(ByVal ItemType As Byte, ByVal ItemID As Integer, ByVal Command As Byte) As Integer
         Try
             Select Case ItemType
-                Case 3 'enumTipNaUredFrmMapa.Door
+                Case enumTipNaUredFrmMapa.Door
                     If glistNoControlDoors.Contains(ItemID) Then
                         Return 1
                     Else
@@ -2396,7 +2396,7 @@ Public Class PROSEventClient
                             Return 2
                         End If
                     End If
-                Case 6 'enumTipNaUredFrmMapa.FO
+                Case enumTipNaUredFrmMapa.FO
                     If glistNoControlOutputs.Contains(ItemID) Then
                         Return 1
                     Else

@@ -437,15 +437,15 @@ Module EventServer
                     Case "Portali"
                         row = fnNovRed(dtTabela, intRedBr, strIme)
                         Dim arrIme() As Byte = Text.Encoding.UTF8.GetBytes(strIme)
-                        subIsprati(Poraka(bytKategorija, CByte(1), 0, intRedBr, New Byte(9) {}, CByte(arrIme.Length), arrIme))
+                        subIsprati(Poraka(bytKategorija, enumBrisiEditAdd.Add, 0, intRedBr, New Byte(9) {}, CByte(arrIme.Length), arrIme))
                     Case "Controleri"
                         subDodajKontroler(intRedBr, CInt(arrZborovi(3)), String.Join(" ", arrZborovi.Skip(4)))
                     Case Else
-                        subIspratiRed(bytKategorija, 1, fnNovRed(dtTabela, intRedBr, strIme))
+                        subIspratiRed(bytKategorija, enumBrisiEditAdd.Add, fnNovRed(dtTabela, intRedBr, strIme))
                 End Select
             Case "change"
                 row("Name") = strIme
-                subIspratiRed(bytKategorija, 2, row)
+                subIspratiRed(bytKategorija, enumBrisiEditAdd.Edit, row)
             Case "delete"
                 If dtTabela.TableName = "Controleri" Then
                     For d As Integer = 0 To arrDeca.GetUpperBound(0)
@@ -455,7 +455,7 @@ Module EventServer
                     Next
                 End If
                 dtTabela.Rows.Remove(row)
-                subIsprati(Poraka(bytKategorija, CByte(3), 0, intRedBr))
+                subIsprati(Poraka(bytKategorija, enumBrisiEditAdd.Delete, 0, intRedBr))
             Case "online", "offline"
                 ' Portals 32 online / 33 offline, controllers 30 / 31.
                 Dim bytStatus As Byte = If(dtTabela.TableName = "Portali", 32, 30) + If(strAkcija = "offline", 1, 0)
@@ -497,7 +497,7 @@ Module EventServer
             Next
         Next
         Dim arrRed() As Byte = fnSpakuvaj(rowKontroler)
-        subIsprati(Poraka(enumServerZaKlientOdTipInfo.Controleri, CByte(1), 0, listIDs.ToArray, BitConverter.GetBytes(CUShort(arrRed.Length)), arrRed))
+        subIsprati(Poraka(enumServerZaKlientOdTipInfo.Controleri, enumBrisiEditAdd.Add, 0, listIDs.ToArray, BitConverter.GetBytes(CUShort(arrRed.Length)), arrRed))
     End Sub
 
 #End Region
