@@ -81,7 +81,7 @@ Public Class PROSEventClient
     Private arrMessageLengthLargeData(3) As Byte
     Private arrEventFromServer() As Byte 'poraka od server
     Private arrEventFromServerLargeData() As Byte
-    Private arrayTemp(15) As Byte
+    Private arrSessionKey(15) As Byte
     Private inDataRowSize As Integer 'Golemina na datarow
     Private lngBeaconTimer As Long 'tajmer za proverka na connection-ot
     Private ushortEventLeft As UShort
@@ -435,8 +435,9 @@ Public Class PROSEventClient
                 Debug.Print(Me.GetType.Assembly.GetName.Version.ToString)
                 glistMessageForServer.AddRange(BitConverter.GetBytes(0))
 
-                ' The login request and its reply use CardNumber. Every later message uses arrayTemp
-                ' from the greeting, so nothing else can be sent or read until this reply is parsed.
+                ' The login request and its reply use CardNumber. Every later message uses
+                ' arrSessionKey from the greeting, so nothing else can be sent or read until this
+                ' reply is parsed.
                 glistMessageForServer = fnSostaviPorak(glistMessageForServer, CardNumber)
                 streamEvents.Write(glistMessageForServer.ToArray, 0, glistMessageForServer.Count)
             End SyncLock
@@ -497,11 +498,11 @@ Public Class PROSEventClient
                     Return enumConnectionStatuses.ReceivedErrorFromServer
                 Case enumPorakaOdServer.GreskaBadPasswordUsername
                     Return enumConnectionStatuses.AuthenticationFailed
-                ' The greeting carries the 16-byte key at 2..17, which goes into arrayTemp and
+                ' The greeting carries the 16-byte key at 2..17, which goes into arrSessionKey and
                 ' wraps every later message on both channels. The bulk-data port follows as an
                 ' Int32 at 18..21, and the four server version bytes at 22..25.
                 Case enumPorakaOdServer.PozdravnaPoraka
-                    Array.ConstrainedCopy(arrEventFromServer, 2, arrayTemp, 0, 16)
+                    Array.ConstrainedCopy(arrEventFromServer, 2, arrSessionKey, 0, 16)
                     gintPortLargeData = BitConverter.ToInt32(arrEventFromServer, 18)
 
 
@@ -616,7 +617,7 @@ Public Class PROSEventClient
                         End Select
 
 
-                        glistMessageForServer = fnSostaviPorak(glistMessageForServer, arrayTemp)
+                        glistMessageForServer = fnSostaviPorak(glistMessageForServer, arrSessionKey)
                         streamEvents.Write(glistMessageForServer.ToArray, 0, glistMessageForServer.Count)
                         If Not fnReadLargeDataAtStartup() Then
                             Return False
@@ -696,7 +697,7 @@ Public Class PROSEventClient
                 Return False
             End If
 
-            arrEventFromServerLargeData = fnOdpakuvaj(arrEventFromServerLargeData, arrayTemp)
+            arrEventFromServerLargeData = fnOdpakuvaj(arrEventFromServerLargeData, arrSessionKey)
 
             Select Case arrEventFromServerLargeData(0)
                 Case enumServerZaPodatoci.VcitajPodatoci
@@ -904,8 +905,8 @@ Public Class PROSEventClient
     ''' <summary>
     ''' Retries every 5 s until both channels open or gblnDisconnect is set. Unlike Connect, it
     ''' keeps the loaded tables and controller types and pumps no Windows messages, so on the UI
-    ''' thread it blocks until it returns. Logging in again replaces arrayTemp and the bulk-data
-    ''' port with the values from the new greeting.
+    ''' thread it blocks until it returns. Logging in again replaces arrSessionKey and the
+    ''' bulk-data port with the values from the new greeting.
     ''' </summary>
     Public Sub subReconnect()
         Try
@@ -1065,7 +1066,7 @@ Public Class PROSEventClient
                                         ' connection alive for another 30 s.
                                         Me.lngBeaconTimer = Now.Ticks + System.TimeSpan.TicksPerSecond * 30 'Ke traga 30 Sekundi
 
-                                        arrEventFromServer = fnOdpakuvaj(arrEventFromServer, arrayTemp)
+                                        arrEventFromServer = fnOdpakuvaj(arrEventFromServer, arrSessionKey)
 
                                         Select Case arrEventFromServer(0)
                                             Case enumServerZaKlientOdTipInfo.GlobalTypeCode
@@ -1114,14 +1115,14 @@ Public Class PROSEventClient
 
     ''' <summary>
     ''' Callers build the message in glistMessageForServer, and this wraps it in place with
-    ''' arrayTemp, so the list must be cleared before the next message is built. The timer thread
-    ''' and public callers share this list, so each caller builds and sends its message while it
-    ''' holds gobjMessageForServerLock.
+    ''' arrSessionKey, so the list must be cleared before the next message is built. The timer
+    ''' thread and public callers share this list, so each caller builds and sends its message
+    ''' while it holds gobjMessageForServerLock.
     ''' </summary>
     Public Function fnSendCommandToServer() As Boolean
         Try
 
-            glistMessageForServer = modFunkciiClientDLL.fnSostaviPorak(glistMessageForServer, arrayTemp)
+            glistMessageForServer = modFunkciiClientDLL.fnSostaviPorak(glistMessageForServer, arrSessionKey)
 
             If streamEvents Is Nothing Then
                 Return False
@@ -1481,12 +1482,12 @@ Public Class PROSEventClient
     ''' </summary>
     Private Sub subEWS_ADD(ByRef arrData() As Byte)
         Try
-            Dim index As Integer = 0
+            Dim intRowSize As Integer = 0
             ' Example: 0x34 at 38 and 0x01 at 39 give 308, so bytes 40..347 are copied.
-            index += arrData(38)
-            index += CInt(arrData(39)) << 8
-            Dim arrDataTemp(index - 1) As Byte
-            Array.ConstrainedCopy(arrData, 40, arrDataTemp, 0, index)
+            intRowSize += arrData(38)
+            intRowSize += CInt(arrData(39)) << 8
+            Dim arrDataTemp(intRowSize - 1) As Byte
+            Array.ConstrainedCopy(arrData, 40, arrDataTemp, 0, intRowSize)
             Dim intDos As Integer
             Dim strImeOp As String = ""
 
@@ -1518,7 +1519,7 @@ Public Class PROSEventClient
             Dim arrFO(0) As Integer
             If tempController.FO > 0 Then ReDim arrFO(tempController.FO - 1)
 
-            Dim index2 As Integer = 0
+            Dim index As Integer = 0
             Dim indexStart As Integer = 0
 
             intDos = 0
@@ -1526,23 +1527,23 @@ Public Class PROSEventClient
             ' record offset k shifted left by 8k. Bytes 10 27 00 00 (hex) give 0x2710 = 10000.
             Do
                 indexStart = 6
-                For index2 = 0 To tempController.Readers - 1
-                    arrReader(index2) += CInt(arrData(intDos + indexStart)) << (intDos * 8)
+                For index = 0 To tempController.Readers - 1
+                    arrReader(index) += CInt(arrData(intDos + indexStart)) << (intDos * 8)
                     indexStart += 4
                 Next
 
-                For index2 = 0 To tempController.Doors - 1
-                    arrDoors(index2) += CInt(arrData(intDos + indexStart)) << (intDos * 8)
+                For index = 0 To tempController.Doors - 1
+                    arrDoors(index) += CInt(arrData(intDos + indexStart)) << (intDos * 8)
                     indexStart += 4
                 Next
 
-                For index2 = 0 To tempController.FI - 1
-                    arrFI(index2) += CInt(arrData(intDos + indexStart)) << (intDos * 8)
+                For index = 0 To tempController.FI - 1
+                    arrFI(index) += CInt(arrData(intDos + indexStart)) << (intDos * 8)
                     indexStart += 4
                 Next
 
-                For index2 = 0 To tempController.FO - 1
-                    arrFO(index2) += CInt(arrData(intDos + indexStart)) << (intDos * 8)
+                For index = 0 To tempController.FO - 1
+                    arrFO(index) += CInt(arrData(intDos + indexStart)) << (intDos * 8)
                     indexStart += 4
                 Next
 
@@ -1683,37 +1684,37 @@ Public Class PROSEventClient
     ''' </summary>
     Private Sub subEWS_CHANGE(ByRef arrData() As Byte)
         Try
-            Dim index As Integer = arrData(6) + (CInt(arrData(7)) << 8)
+            Dim intRowSize As Integer = arrData(6) + (CInt(arrData(7)) << 8)
 
-            Dim arrDataTemp(index - 1) As Byte
-            Array.ConstrainedCopy(arrData, 8, arrDataTemp, 0, index)
+            Dim arrDataTemp(intRowSize - 1) As Byte
+            Array.ConstrainedCopy(arrData, 8, arrDataTemp, 0, intRowSize)
 
-            Dim zaedno As DataRow = fnDeSerializeAndDeCompressDATAROW(arrDataTemp, Me.gdtControlers)
+            Dim dataOsnovna As DataRow = fnDeSerializeAndDeCompressDATAROW(arrDataTemp, Me.gdtControlers)
 
-            If IsNothing(zaedno) Then
+            If IsNothing(dataOsnovna) Then
                 Exit Sub
             End If
-            Dim dtRowBefore As DataRow = Me.gdtControlers.Rows.Find(CInt(zaedno("RedBr")))
+            Dim rowControlerBefore As DataRow = Me.gdtControlers.Rows.Find(CInt(dataOsnovna("RedBr")))
 
-            If IsNothing(dtRowBefore) Then
+            If IsNothing(rowControlerBefore) Then
                 Exit Sub
             End If
-            gintPortal = dtRowBefore("Portal")
+            gintPortal = rowControlerBefore("Portal")
             Dim rowPortal As DataRow = Me.gdtPortals.Rows.Find(gintPortal)
             If rowPortal Is Nothing Then
                 Exit Sub
             End If
-            If Not fnHasChangesInDATAROW_GetChanges(dtRowBefore, zaedno) Then
+            If Not fnHasChangesInDATAROW_GetChanges(rowControlerBefore, dataOsnovna) Then
                 Exit Sub 'Nema sto da se menuva, pa go izbegnuvame nepotrebniot update
             End If
 
-            dtRowBefore.AcceptChanges()
-            If IsDBNull(zaedno("Name")) Then
+            rowControlerBefore.AcceptChanges()
+            If IsDBNull(dataOsnovna("Name")) Then
                 Exit Sub 'Znaci imalo samo sostojbi, a ne nastani za kontrolerot i ne morame da gi updatene funkciite
             End If
 
             RaiseEvent ConfigurationChanged(sender:=Me, e:=New ConfigurationChangedArgs(tip:=enumTipNaPodatok.Kontroler, change:=enumBrisiEditAdd.Edit,
-                                                                      redBr:=dtRowBefore("RedBr")))
+                                                                      redBr:=rowControlerBefore("RedBr")))
 
         Catch ex As Exception
             Debug.Print(Now.TimeOfDay.ToString & " modFunkciiClient/subEWS_CHANGE-Exception:" & ex.Message)
@@ -2035,12 +2036,12 @@ Public Class PROSEventClient
 
                     Array.ConstrainedCopy(arrEventFromServer, 8, tempData, 0, inDataRowSize)
 
-                    Dim rowUserBefore As DataRow = fnDeSerializeAndDeCompressDATAROW(tempData, Me.gdtUsers)
-                    If Not IsNothing(rowUserBefore) Then
-                        Dim rowUserMemory As DataRow = Me.gdtUsers.Rows.Find(CInt(rowUserBefore("RedBr")))
+                    Dim rowUserIncoming As DataRow = fnDeSerializeAndDeCompressDATAROW(tempData, Me.gdtUsers)
+                    If Not IsNothing(rowUserIncoming) Then
+                        Dim rowUserMemory As DataRow = Me.gdtUsers.Rows.Find(CInt(rowUserIncoming("RedBr")))
 
                         If Not IsNothing(rowUserMemory) Then
-                            fnHasChangesInDATAROW_GetChanges(rowUserMemory, rowUserBefore)
+                            fnHasChangesInDATAROW_GetChanges(rowUserMemory, rowUserIncoming)
                         End If
                     End If
 
