@@ -506,7 +506,7 @@ Public Class PROSEventClient
                     gintPortLargeData = BitConverter.ToInt32(arrEventFromServer, 18)
 
 
-                    Me.ServerVersion = New Version(CInt(arrEventFromServer(22)), CInt(arrEventFromServer(23)), CInt(arrEventFromServer(24)), CInt(arrEventFromServer(25)))
+                    Me.ServerVersion = New Version(arrEventFromServer(22), arrEventFromServer(23), arrEventFromServer(24), arrEventFromServer(25))
                     Dim intNameLength As Integer
                     Dim intDodatniBajti As Integer
                     Dim indeksStart As Integer = 26
@@ -539,7 +539,6 @@ Public Class PROSEventClient
                         gstrControllersName = System.Text.Encoding.UTF8.GetString(tempBytes)
                     End With
                 Case enumPorakaOdServer.OwnerIDdozvoli
-                    Dim versionServer As New Version(arrEventFromServer(2), arrEventFromServer(3), arrEventFromServer(4), arrEventFromServer(5))
                     Return enumConnectionStatuses.IncorrectOwnerID
                 Case enumPorakaOdServer.GreskaBadClientApp
                     Return enumConnectionStatuses.IncorrectClientApp
@@ -1316,7 +1315,6 @@ Public Class PROSEventClient
                         End If
                     Case 1, 2 'Add / Delete EWS
                         If Not glistHideControllers.Contains(intControllerO) Then
-                            Dim dtTemp As New DateTime(arrEventFromServer(40) + 2000, arrEventFromServer(41), arrEventFromServer(42), arrEventFromServer(43), arrEventFromServer(44), arrEventFromServer(45))
                             RaiseEvent HardwareEvent(Me, New HardwareEventArgs(Me.EventTime, Me.ushortEventLeft, Me.intEventO, Me.intControllerO, Me.intUserO, Me.intDoorO, Me.uintIDO, Me.intReaderO, Me.intFIO, Me.intFOO, Me.intPortalO))
                         End If
                     Case 3, 4, 5 'Log In Log Out Enter Card 
@@ -1432,14 +1430,11 @@ Public Class PROSEventClient
                     subEWS_CHANGE(Me.arrEventFromServer)
 
                 Case enumBrisiEditAdd.Delete
-                    Dim intKontroler As Integer = 0
-                    intKontroler = BitConverter.ToInt32(arrEventFromServer, 6)
+                    Dim intKontroler As Integer = BitConverter.ToInt32(arrEventFromServer, 6)
 
                     Dim dr As DataRow = Me.gdtControlers.Rows.Find(intKontroler)
 
                     If dr IsNot Nothing Then
-                        Dim strControllerName As String = dr("Name").ToString
-                        Dim strPortalName As String = dr("PortalName").ToString
                         subDeleteEWS(intKontroler)
                     End If
 
@@ -1489,7 +1484,6 @@ Public Class PROSEventClient
             Dim arrDataTemp(intRowSize - 1) As Byte
             Array.ConstrainedCopy(arrData, 40, arrDataTemp, 0, intRowSize)
             Dim intDos As Integer
-            Dim strImeOp As String = ""
 
             Dim rowControler As DataRow = fnDeSerializeAndDeCompressDATAROW(arrDataTemp, Me.gdtControlers)
             If IsNothing(rowControler) Then
@@ -1725,7 +1719,6 @@ Public Class PROSEventClient
         Try
             Dim strFilter As String = "Controller = " & intControllerX.ToString
 
-            Dim intPortal As Integer
             Dim rowReader As DataRow
             For Each rowReader In gdtReaders.Select(strFilter)
                 rowReader.Delete()
@@ -1749,11 +1742,9 @@ Public Class PROSEventClient
                 rowFO.Delete()
             Next
             gdtFO.AcceptChanges()
-            intPortal = 0
             Dim rowController As DataRow = gdtControlers.Rows.Find(intControllerX)
 
             If rowController IsNot Nothing Then
-                intPortal = rowController("Portal")
                 rowController.Delete()
                 Me.gdtControlers.AcceptChanges()
             End If
@@ -2081,9 +2072,8 @@ Public Class PROSEventClient
     ''' Then come an input count and 5-byte input records, an output count and 5-byte output
     ''' records, and one more count whose records are stepped over.
     ''' </summary>
-    Private Sub subObrabotiPortalsControllersStatus(ByVal arrEventFromSrv() As Byte)
+    Private Sub subObrabotiPortalsControllersStatus(ByVal arrData() As Byte)
         Try
-            Dim arrData() As Byte = arrEventFromSrv
             Dim intPortalsCount As Integer = 0
             Dim intControllersCount As Integer = 0
             Dim intPortal As Integer = 0
@@ -2305,7 +2295,6 @@ Public Class PROSEventClient
         Try
             Dim intTemp As Integer
             Dim strFilter As String = "Controller = " & intController.ToString
-            Dim strChildNames As String = ""
 
             For Each rowZapis As DataRow In gdtDoors.Select(strFilter)
                 intTemp = rowZapis("RedBr")
