@@ -1,6 +1,5 @@
 Imports PROS_Event_Client_demo
 Imports PROS_Event_Client_dll
-Imports PROS_Event_Client_dll.modFunctions
 
 Namespace PROS_Event_Client_demo
 Public Class frmUsers
@@ -15,7 +14,7 @@ Public Class frmUsers
     End Sub
 
     Private Sub frmUsers_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
-        If intUserType = 0 Then gbFunction.Visible = False
+        If intUserType = UserTypes.NormalUser Then gbFunction.Visible = False
 
         Me.Cursor = Cursors.Default
         subLoadUsers()
@@ -29,9 +28,9 @@ Public Class frmUsers
             blnFormLoaded = False
             dgvUsers.Rows.Clear()
             Select Case intUserType
-                Case 0
+                Case UserTypes.NormalUser
                     strFilter = "(FCard IN (0, 86))"
-                Case 2
+                Case UserTypes.FunctionCards
                     strFilter = "(FCard IN (173, 202, 234, 240))"
             End Select
             For Each rowUser As DataRow In frmMain.PROSClient.gdtUsers.Select(strFilter)
@@ -57,7 +56,7 @@ Public Class frmUsers
         ' On an empty list the IDs and dates keep their previous values.
         If dgvUsers.Rows.Count = 0 Then
             Select Case intUserType
-                Case 0
+                Case UserTypes.NormalUser
                     lblDepartmentName.Text = ""
                     picFoto.Image = Nothing
             End Select
@@ -80,7 +79,7 @@ Public Class frmUsers
             lblDateTo.Text = CDate(rowUserSelected("Stop")).ToString
 
             Select Case intUserType
-                Case 0
+                Case UserTypes.NormalUser
                     Dim rowDep As DataRow = frmMain.PROSClient.gdtDepartments.Rows.Find(CInt(rowUserSelected("Department")))
                     If rowDep Is Nothing Then
                         lblDepartmentName.Text = ""
@@ -106,13 +105,13 @@ Public Class frmUsers
                         textReceiver.Text = rowUserSelected(textReceiver.Name).ToString
                     Next
 
-                Case 2
+                Case UserTypes.FunctionCards
                     'Funkcija
-                    For Each RadioButton As RadioButton In gbFunction.Controls.OfType(Of RadioButton)
+                    For Each rbFunction As RadioButton In gbFunction.Controls.OfType(Of RadioButton)
                         ' Radio button tags must match the function card codes in the load filter.
                         ' If none matches, the previous choice stays checked.
-                        If CInt(RadioButton.Tag) = CInt(rowUserSelected("FCard")) Then
-                            RadioButton.Checked = True
+                        If CInt(rbFunction.Tag) = CInt(rowUserSelected("FCard")) Then
+                            rbFunction.Checked = True
                             Exit For
                         End If
                     Next
