@@ -148,7 +148,7 @@ namespace PROS_Event_Client_Demo
         /// The door id comes from the Tag of the selected node, which subDisplayClient sets to the
         /// door's RedBr.
         /// </summary>
-        private void tmsiDoorItemOpen_Click(object sender, EventArgs e)
+        private void tsmiDoorItemOpen_Click(object sender, EventArgs e)
         {
             PROSClient.SendCommand(Constants.CommandDevice.Door, Convert.ToInt32(tvSystem.SelectedNode.Tag),
                 (byte)Constants.CommandDoor.ReleaseDoor);
@@ -417,12 +417,12 @@ namespace PROS_Event_Client_Demo
                     DataRow rContRow = PROSClient.gdtUsers.Rows.Find(User);
                     if (rContRow != null)
                     {
-                        User_Name = PROSClient.gdtUsers.Rows.Find(User)["Name"].ToString();
+                        User_Name = rContRow["Name"].ToString();
                         // A DBNull photo keeps the default icon. Otherwise the stored bytes are
                         // turned into an image.
-                        if (!(PROSClient.gdtUsers.Rows.Find(User)["Foto"] == DBNull.Value))
+                        if (!(rContRow["Foto"] == DBNull.Value))
                         {
-                            imgTemp = modFunctions.fnImageFromBytes((byte[])PROSClient.gdtUsers.Rows.Find(User)["Foto"]);
+                            imgTemp = modFunctions.fnImageFromBytes((byte[])rContRow["Foto"]);
                         }
                     }
                 }
@@ -992,7 +992,7 @@ namespace PROS_Event_Client_Demo
             this.tsmiDoorItemOpen.Name = "tsmiDoorItemOpen";
             this.tsmiDoorItemOpen.Size = new System.Drawing.Size(118, 22);
             this.tsmiDoorItemOpen.Text = "Release";
-            this.tsmiDoorItemOpen.Click += new System.EventHandler(this.tmsiDoorItemOpen_Click);
+            this.tsmiDoorItemOpen.Click += new System.EventHandler(this.tsmiDoorItemOpen_Click);
             // 
             // tsmiDoorItemLock
             // 

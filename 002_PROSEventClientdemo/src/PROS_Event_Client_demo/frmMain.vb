@@ -61,9 +61,9 @@ Public Class frmMain
             ' The Disconnect item is enabled before the result of Connect is known, so it stays
             ' enabled even when Connect fails.
             DisconnectToolStripMenuItem.Enabled = True
-            ' Only a return value of 0 is treated as success. True selects the one-shot mode; the
-            ' continuous menu passes False.
-            If (PROSClient.Connect(True) = 0) Then
+            ' Only a return value of Connected is treated as success. True selects the one-shot
+            ' mode; the continuous menu passes False.
+            If (PROSClient.Connect(True) = PROS_Event_Client_DLL.Constants.ConnectionStates.Connected) Then
                 ' The tree must be built before statuses are requested, because every status
                 ' update finds its node by key; if a node is missing, its update has nothing to
                 ' change.
@@ -89,7 +89,7 @@ Public Class frmMain
         If frmConnect.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             DisconnectToolStripMenuItem.Enabled = True
-            If (PROSClient.Connect(False) = 0) Then
+            If (PROSClient.Connect(False) = PROS_Event_Client_DLL.Constants.ConnectionStates.Connected) Then
 
                 subDisplayClient()   'Inicijalna pripema display-a klijenta 
                 PROSClient.RefreshDevicesStatus() 'iniciranje liste statusa uredjaja
@@ -114,7 +114,7 @@ Public Class frmMain
             MsgBox("Users table is not loaded. You need to connect to server first.")
         Else
             'Otvaranje dijaloga korisnika
-            Dim dlg As frmUsers = New frmUsers(0)
+            Dim dlg As frmUsers = New frmUsers(UserTypes.NormalUser)
             ' The dialog is modeless and owned by this form, so several can be open at once.
             dlg.Show(Me)
         End If
@@ -126,46 +126,46 @@ Public Class frmMain
             MsgBox("Users table is not loaded. You need to connect to server first.")
         Else
             'Otvaranje dijaloga korisnika
-            Dim dlg As frmUsers = New frmUsers(2)
+            Dim dlg As frmUsers = New frmUsers(UserTypes.FunctionCards)
             dlg.Show(Me)
         End If
     End Sub
 
 
     ' Short cut menu event handlers za otvaranje vrata - dovoljno je jedan handler za releas, lock i unblock
-    Private Sub tmsiDoorItemOpen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiDoorItemOpen.Click
+    Private Sub tsmiDoorItemOpen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiDoorItemOpen.Click
         ' Tag holds the door's RedBr as a string, written in subDisplayClient. This relies on
         ' SelectedNode being the node that was right-clicked, which tvSystem_NodeMouseClick
         ' guarantees.
-        PROSClient.SendCommand(3, tvSystem.SelectedNode.Tag, 12)
+        PROSClient.SendCommand(PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypeDoor, tvSystem.SelectedNode.Tag, 12)
     End Sub
     Private Sub tsmiDoorItemLock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiDoorItemLock.Click
-        PROSClient.SendCommand(3, tvSystem.SelectedNode.Tag, 13)
+        PROSClient.SendCommand(PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypeDoor, tvSystem.SelectedNode.Tag, 13)
     End Sub
     Private Sub tsmiDoorItemUnlock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiDoorItemUnlock.Click
-        PROSClient.SendCommand(3, tvSystem.SelectedNode.Tag, 14)
+        PROSClient.SendCommand(PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypeDoor, tvSystem.SelectedNode.Tag, 14)
     End Sub
 
     ' Short cut menu event handlers za User Free outut
     Private Sub tsmiFreeOutputEnable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiFreeOutputEnable.Click
         ' Output items use the output's RedBr from Tag, the same way door items do. Only the last
         ' argument differs between the output actions.
-        PROSClient.SendCommand(6, tvSystem.SelectedNode.Tag, 16)
+        PROSClient.SendCommand(PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypeOutput, tvSystem.SelectedNode.Tag, 16)
     End Sub
     Private Sub tsmiFreeOutputDisable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiFreeOutputDisable.Click
-        PROSClient.SendCommand(6, tvSystem.SelectedNode.Tag, 17)
+        PROSClient.SendCommand(PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypeOutput, tvSystem.SelectedNode.Tag, 17)
     End Sub
     Private Sub tsmiFreeOutputActivate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiFreeOutputActivate.Click
-        PROSClient.SendCommand(6, tvSystem.SelectedNode.Tag, 15)
+        PROSClient.SendCommand(PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypeOutput, tvSystem.SelectedNode.Tag, 15)
     End Sub
 
     ' Shortcut menu event handlers za output - on
     Private Sub tsmiOutputON_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiOutputON.Click
-        PROSClient.SendCommand(6, tvSystem.SelectedNode.Tag, 102)
+        PROSClient.SendCommand(PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypeOutput, tvSystem.SelectedNode.Tag, 102)
     End Sub
     ' Shortcut menu event handlers za output - of
     Private Sub tsmiOutputOFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiOutputOFF.Click
-        PROSClient.SendCommand(6, tvSystem.SelectedNode.Tag, 103)
+        PROSClient.SendCommand(PROS_Event_Client_DLL.Constants.DeviceTypes.DeviceTypeOutput, tvSystem.SelectedNode.Tag, 103)
     End Sub
 
     Private Sub tvSystem_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvSystem.NodeMouseClick
@@ -184,55 +184,55 @@ Public Class frmMain
             ' set under the same keys.
             Me.tvSystem.Nodes.Clear()
 
-            For Each red As DataRow In PROSClient.gdtPortals.Rows  'Popunjavanje koncentratora
+            For Each rowPortal As DataRow In PROSClient.gdtPortals.Rows  'Popunjavanje koncentratora
 
-                tvSystem.Nodes.Add(red("RedBr").ToString, red("Name").ToString, "PortalStateDisconnected", "PortalStateDisconnected") 'dodavanje child nodova
-                Dim portal As TreeNode = tvSystem.Nodes(red("RedBr").ToString)
+                tvSystem.Nodes.Add(rowPortal("RedBr").ToString, rowPortal("Name").ToString, "PortalStateDisconnected", "PortalStateDisconnected") 'dodavanje child nodova
+                Dim portal As TreeNode = tvSystem.Nodes(rowPortal("RedBr").ToString)
                 Dim kontroler As TreeNode
 
                 ' DataTable.Select filters on the column value, so each controller appears only
                 ' under the portal whose RedBr it holds.
-                For Each red1 As DataRow In PROSClient.gdtControlers.Select("Portal = " & red("RedBr").ToString)
-                    portal.Nodes.Add("C" & red1("RedBr").ToString, red1("Name").ToString, "ControlerStateDisconnected", "ControlerStateDisconnected") ' Add child
+                For Each rowController As DataRow In PROSClient.gdtControlers.Select("Portal = " & rowPortal("RedBr").ToString)
+                    portal.Nodes.Add("C" & rowController("RedBr").ToString, rowController("Name").ToString, "ControlerStateDisconnected", "ControlerStateDisconnected") ' Add child
 
-                    kontroler = portal.Nodes.Item("C" & red1("RedBr").ToString)
+                    kontroler = portal.Nodes.Item("C" & rowController("RedBr").ToString)
 
-                    For Each red2 As DataRow In PROSClient.gdtDoors.Select("Controller = " & red1("RedBr").ToString)
+                    For Each rowDoor As DataRow In PROSClient.gdtDoors.Select("Controller = " & rowController("RedBr").ToString)
                         ' Each rebuild resets the status columns of the door rows in the client's
                         ' table to not configured; the real values only arrive after
                         ' RefreshDevicesStatus.
-                        red2("DoorStatus") = PROS_Event_Client_DLL.Constants.DoorStates.DoorStateNotConfigured
-                        red2("LockStatus") = PROS_Event_Client_DLL.Constants.LockStates.LockStateNotConfigured
-                        red2("Alarm") = PROS_Event_Client_DLL.Constants.AlarmStates.AlarmStateNotConfigured
-                        kontroler.Nodes.Add("D" & red2("RedBr").ToString, red2("Name").ToString, "DoorStateUnknown", "DoorStateUnknown") ' Add child  Door node
-                        kontroler.Nodes("D" & red2("RedBr").ToString).ContextMenuStrip = cmsDoorItem
+                        rowDoor("DoorStatus") = PROS_Event_Client_DLL.Constants.DoorStates.DoorStateNotConfigured
+                        rowDoor("LockStatus") = PROS_Event_Client_DLL.Constants.LockStates.LockStateNotConfigured
+                        rowDoor("Alarm") = PROS_Event_Client_DLL.Constants.AlarmStates.AlarmStateNotConfigured
+                        kontroler.Nodes.Add("D" & rowDoor("RedBr").ToString, rowDoor("Name").ToString, "DoorStateUnknown", "DoorStateUnknown") ' Add child  Door node
+                        kontroler.Nodes("D" & rowDoor("RedBr").ToString).ContextMenuStrip = cmsDoorItem
                         ' The context menu handlers send this Tag straight to SendCommand, so only
                         ' nodes that have a Tag get a menu.
-                        kontroler.Nodes("D" & red2("RedBr").ToString).Tag = red2("RedBr").ToString ' upisujem RedBr u node.tag property da bi imao field na raspolaganju za određivanje koji čvor je selektovan pri pozivu procedure short cut menu itema
+                        kontroler.Nodes("D" & rowDoor("RedBr").ToString).Tag = rowDoor("RedBr").ToString ' upisujem RedBr u node.tag property da bi imao field na raspolaganju za određivanje koji čvor je selektovan pri pozivu procedure short cut menu itema
 
-                        With kontroler.Nodes("D" & red2("RedBr").ToString)
+                        With kontroler.Nodes("D" & rowDoor("RedBr").ToString)
                             ' The lock and alarm nodes reuse the door's RedBr with the L and A
                             ' prefixes, so a door status event with one DeviceID can reach all
                             ' three nodes.
-                            .Nodes.Add("L" & red2("RedBr").ToString, red2("Name").ToString & " Lock", "LockUnknown", "LockUnknown") 'dodavanje lock nodova
-                            .Nodes.Add("A" & red2("RedBr").ToString, red2("Name").ToString & "Alarm", "AlarmNormal", "AlarmNormal") 'dodavanje alarm nodova
+                            .Nodes.Add("L" & rowDoor("RedBr").ToString, rowDoor("Name").ToString & " Lock", "LockUnknown", "LockUnknown") 'dodavanje lock nodova
+                            .Nodes.Add("A" & rowDoor("RedBr").ToString, rowDoor("Name").ToString & "Alarm", "AlarmNormal", "AlarmNormal") 'dodavanje alarm nodova
                         End With
                     Next
 
                     ' Dodavanje Fine inputa
                     kontroler.Nodes.Add("FI", "Inputs", "InputStateON", "InputStateON")
 
-                    For Each red3 As DataRow In PROSClient.gdtFI.Select("Controller = " & red1("RedBr").ToString)
-                        kontroler.Nodes("FI").Nodes.Add("I" & red3("RedBr").ToString, red3("Name").ToString, "InputStateUnknown", "InputStateUnknown") ' Dodavanje seta Input nodova
+                    For Each rowInput As DataRow In PROSClient.gdtFI.Select("Controller = " & rowController("RedBr").ToString)
+                        kontroler.Nodes("FI").Nodes.Add("I" & rowInput("RedBr").ToString, rowInput("Name").ToString, "InputStateUnknown", "InputStateUnknown") ' Dodavanje seta Input nodova
                     Next
 
                     ' Dodavanje Fine outputa
                     kontroler.Nodes.Add("FO", "Outputs", "OutputStateON", "OutputStateON")
-                    For Each red4 As DataRow In PROSClient.gdtFO.Select("Controller = " & red1("RedBr").ToString)
+                    For Each rowOutput As DataRow In PROSClient.gdtFO.Select("Controller = " & rowController("RedBr").ToString)
 
-                        kontroler.Nodes("FO").Nodes.Add("O" & red4("RedBr").ToString, red4("Name").ToString, "OutputStateUnknown", "OutputStateUnknown") ' Dodavanje seta Output nodova
-                        kontroler.Nodes("FO").Nodes("O" & red4("RedBr").ToString).ContextMenuStrip = cmsFreeOutput
-                        kontroler.Nodes("FO").Nodes("O" & red4("RedBr").ToString).Tag = red4("RedBr").ToString ' Snimanje RedBr u Node.Tag
+                        kontroler.Nodes("FO").Nodes.Add("O" & rowOutput("RedBr").ToString, rowOutput("Name").ToString, "OutputStateUnknown", "OutputStateUnknown") ' Dodavanje seta Output nodova
+                        kontroler.Nodes("FO").Nodes("O" & rowOutput("RedBr").ToString).ContextMenuStrip = cmsFreeOutput
+                        kontroler.Nodes("FO").Nodes("O" & rowOutput("RedBr").ToString).Tag = rowOutput("RedBr").ToString ' Snimanje RedBr u Node.Tag
 
                     Next
 
@@ -298,42 +298,42 @@ Public Class frmMain
             Dim PortalName As String = ""
             ' An id of 0 or less means the event carries no such device, and the column stays
             ' empty. Rows.Find needs a primary key on the table.
-            If (CBool(Portal > 0)) Then
+            If Portal > 0 Then
                 Dim drTemp = PROSClient.gdtPortals.Rows.Find(Portal)
                 If Not (drTemp Is Nothing) Then
                     PortalName = drTemp("Name").ToString
                 End If
             End If
             Dim ControllerName As String = ""
-            If (CBool(Controller > 0)) Then
+            If Controller > 0 Then
                 Dim drTemp = PROSClient.gdtControlers.Rows.Find(Controller)
                 If Not (drTemp Is Nothing) Then
                     ControllerName = drTemp("Name").ToString
                 End If
             End If
             Dim DoorName As String = ""
-            If (CBool(Door > 0)) Then
+            If Door > 0 Then
                 Dim drTemp = PROSClient.gdtDoors.Rows.Find(Door)
                 If Not (drTemp Is Nothing) Then
                     DoorName = drTemp("Name").ToString
                 End If
             End If
             Dim ReaderName As String = ""
-            If (CBool(Reader > 0)) Then
+            If Reader > 0 Then
                 Dim drTemp = PROSClient.gdtReaders.Rows.Find(Reader)
                 If Not (drTemp Is Nothing) Then
                     ReaderName = drTemp("Name").ToString
                 End If
             End If
             Dim FIName As String = ""
-            If (CBool(FI > 0)) Then
+            If FI > 0 Then
                 Dim drTemp = PROSClient.gdtFI.Rows.Find(FI)
                 If Not (drTemp Is Nothing) Then
                     FIName = drTemp("Name").ToString
                 End If
             End If
             Dim FOName As String = ""
-            If (CBool(FO > 0)) Then
+            If FO > 0 Then
                 Dim drTemp = PROSClient.gdtFO.Rows.Find(FO)
                 If Not (drTemp Is Nothing) Then
                     FOName = drTemp("Name").ToString
@@ -345,12 +345,12 @@ Public Class frmMain
             ' This default icon stays in place when there is no user, the user is unknown, or the
             ' Foto column is DBNull.
             Dim EventImage As Image = Me.ilIkoni.Images("User")
-            If (CBool(User > 0)) Then
+            If User > 0 Then
                 Dim drTemp = PROSClient.gdtUsers.Rows.Find(User)
                 If Not (drTemp Is Nothing) Then
-                    UserName = PROSClient.gdtUsers.Rows.Find(User)("Name").ToString
-                    If Not (IsDBNull(PROSClient.gdtUsers.Rows.Find(User)("Foto"))) Then
-                        EventImage = fnImageFromBytes(PROSClient.gdtUsers.Rows.Find(User)("Foto"))
+                    UserName = drTemp("Name").ToString
+                    If Not (IsDBNull(drTemp("Foto"))) Then
+                        EventImage = fnImageFromBytes(drTemp("Foto"))
                     End If
                 End If
             End If

@@ -18,8 +18,7 @@ Module modFunctions
 
             ' The stream is left open because the image keeps reading from it while it lives.
             Dim ms As New IO.MemoryStream(imgData)
-            Dim retVal As Image = Image.FromStream(ms)
-            Return retVal
+            Return Image.FromStream(ms)
         Catch ex As Exception
             ' Invalid image data returns Nothing rather than raising an error.
             Return Nothing
