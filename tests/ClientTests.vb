@@ -3,7 +3,7 @@ Imports System.Threading.Tasks
 Imports PROS_Event_Client_DLL.Constants
 
 ''' <summary>
-''' The client's jobs, through PROSEventClient as the demo uses it, against the stand-in server.
+''' PROSEventClient as the demo uses it, against the stand-in server.
 ''' </summary>
 Public Class ClientTests
 

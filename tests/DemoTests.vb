@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports PROS_Event_Client_demo
 
 ''' <summary>
-''' The demo's jobs through its own forms: frmMain as the program's main form (its default
+''' The demo through its own forms: frmMain as the program's main form (its default
 ''' instance, which frmConnect and frmUsers read), connected to the stand-in through its menu.
 ''' </summary>
 Public Class DemoTests
